@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Represents an in-process Phantom plugin entry point.
 ''' </summary>
-Public Interface IPhantomPlugin
+Partial Public Interface IPhantomPlugin
 
     ''' <summary>
     ''' Activates the plugin.

@@ -2,7 +2,7 @@
 ''' In-process plugin entry point. Out-of-process plugins typically expose
 ''' these methods through a package executable and JSON protocol.
 ''' </summary>
-Public Interface IPhantomPlugin
+Partial Public Interface IPhantomPlugin
     Function InitializeAsync(context As PluginExecutionContext) As Task
     ''' <summary>
     ''' Contributions is synchronous, unlike the other members, so it hands back the declared

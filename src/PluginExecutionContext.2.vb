@@ -1,4 +1,4 @@
-Public Class PluginExecutionContext
+Partial Public Class PluginExecutionContext
 Public Property HostId As String = String.Empty
 ''' <summary>
 ''' Nullable, so "no project" stays distinct from Guid.Empty.

@@ -2,7 +2,7 @@
 ''' Host-provided context shared with plugins. Every capability API must be
 ''' gated here so plugins cannot bypass the host boundary.
 ''' </summary>
-Public Class PluginExecutionContext
+Partial Public Class PluginExecutionContext
     ''' <summary>
     ''' Both capability sets start as None, so a new context has no access until the host
     ''' assigns flags.
@@ -14,7 +14,6 @@ Public Class PluginExecutionContext
     End Sub
 
     Public Property PluginId As String = String.Empty
-    Public Property ProjectId As Guid
     Public Property EntryPoint As PluginEntryPoint
     Public Property DeclaredCapabilityStrings As List(Of String)
     Public Property DeclaredCapabilities As PluginCapability
