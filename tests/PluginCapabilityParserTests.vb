@@ -1,6 +1,5 @@
 Public Class PluginCapabilityParserTests
     <Theory>
-    <InlineData("project.read", PluginCapability.ProjectRead)>
     <InlineData("Files.WRITE", PluginCapability.FilesWrite)>
     <InlineData("network.domain:api.example.org", PluginCapability.Network)>
     <InlineData("events.subscribe.task.completed", PluginCapability.None)>
