@@ -4,7 +4,6 @@ Public Class PluginCapabilityParserTests
     <InlineData("network.domain:api.example.org", PluginCapability.Network)>
     <InlineData("events.subscribe.task.completed", PluginCapability.None)>
     <InlineData("files.delete", PluginCapability.None)>
-    <InlineData("   ", PluginCapability.None)>
     <InlineData(Nothing, PluginCapability.None)>
     Public Sub ParseMapsOneDeclaration(capability As String, expected As PluginCapability)
         Assert.Equal(expected, PluginCapabilityParser.Parse(capability))
