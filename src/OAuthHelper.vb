@@ -23,7 +23,7 @@ Return Base64UrlEncode(SHA256.HashData(Encoding.ASCII.GetBytes(codeVerifier)))
 End Function
 
 Public Shared Function BuildLoopbackCallbackUri(port As Integer) As Uri
-If port <= 0 OrElse port > 65535 Then
+If port <= 0 OrElse port > IPEndPoint.MaxPort Then
 Throw New ArgumentOutOfRangeException(NameOf(port), "Port must be between 1 and 65535.")
 End If
 
