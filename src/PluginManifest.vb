@@ -6,7 +6,7 @@ Public Class PluginManifest
 ''' <summary>
 ''' Defaults to "1.0" when the source does not set it.
 ''' </summary>
-Public Property SchemaVersion As String = "1.0"
+Public Property SchemaVersion As String = SdkInfo.SchemaVersion
 Public Property Id As String = String.Empty
 Public Property Name As String = String.Empty
 Public Property Version As String = String.Empty
