@@ -1,8 +1,3 @@
-Imports System.Net
-Imports System.Net.Http
-Imports System.Net.Sockets
-Imports System.Threading
-
 Public Class OAuthHelperTests
     <Fact>
     Public Sub VerifierIs43Base64UrlCharactersAndNewEachCall()

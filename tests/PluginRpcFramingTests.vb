@@ -1,8 +1,3 @@
-Imports System.IO
-Imports System.Text
-Imports System.Text.Json.Nodes
-Imports System.Threading
-
 Public Class PluginRpcFramingTests
     <Fact>
     Public Async Function RequestRoundTripsAsLengthPrefixedCamelCaseJson() As Task
